@@ -303,7 +303,7 @@ Partial Class ReportPrepaid_PrepaidMemberInfo
 
         filename = "PrepaidHistory" & Date.Now.ToString("yyyyMMdd_HHmmss", invc) & ".xls"
 
-        strCssPath = Replace(UCase(Path.GetDirectoryName(Request.ServerVariables("PATH_TRANSLATED"))), UCase("LinkOtherSystemReports"), "")
+        strCssPath = Replace(Path.GetDirectoryName(Request.ServerVariables("PATH_TRANSLATED")), UCase("LinkOtherSystemReports"), "", , , CompareMethod.Text)
         strCssPath &= "StyleSheet\admin.css"
 
         stringCharset = GetExportCharSetWhenExportToExcel()
