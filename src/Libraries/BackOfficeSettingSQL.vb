@@ -8,7 +8,7 @@ Namespace BackOfficeSettingSQL
         Public Function GetLanguageDataTable(ByVal langPath As String, ByVal xmlFile As String, ByVal categoryID As String, ByVal dataType As Integer) As DataTable
             Dim dsLang As New DataSet
             dsLang.ReadXml(IO.Path.Combine(langPath, xmlFile))
-            Return New DataView(dsLang.Tables("Text"), "CategoryID = '" & categoryID.Replace("'", "''") & "'", "", DataViewRowState.CurrentRows).ToTable()
+            Return New DataView(dsLang.Tables("Text"), "CategoryID = '" & categoryID & "'", "", DataViewRowState.CurrentRows).ToTable()
         End Function
 
         Public Function GetLanguageText(ByVal dtLang As DataTable, ByVal textID As Integer, ByVal columnName As String, ByVal defaultText As String) As String
