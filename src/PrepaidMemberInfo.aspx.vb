@@ -69,7 +69,7 @@ Partial Class ReportPrepaid_PrepaidMemberInfo
                 DisplayPrepaidCardHistoryReport()
             End If
         Catch ex As Exception
-            errorMsg.InnerHtml = ex.ToString
+            errorMsg.InnerHtml = Server.HtmlEncode(ex.Message)
         End Try
     End Sub
 

@@ -52,11 +52,12 @@ Public Class PageTests
     End Sub
 
     <Fact>
-    Public Sub AMissingCardShowsEmptyDetailsAndNoRows()
+    Public Sub AMissingCardShowsEmptyDetailsAndNoRowsAndABadOneOnlyAnEncodedMessage()
         Dim page As String = Open("0&CardProductLevelID=1")
         Assert.Contains("<span id=""lblCardNo""></span>", page)
         Assert.Contains("<div id=""errorMsg"" class=""error""></div>", page)
         Assert.Equal(0, HistoryRows(page))
+        Assert.Contains("<div id=""errorMsg"" class=""error"">Conversion from string &quot;12ab&quot; to type &#39;Integer&#39; is not valid.</div>", Open("12ab&CardProductLevelID=1"))
     End Sub
 
     ' 9 March 23:59:59 and 16 March 00:00 lie outside, as does card 9001/2; the balance carries the 9 March top up.
