@@ -96,14 +96,12 @@ Partial Class ReportPrepaid_PrepaidMemberInfo
     Private Sub SetLangaugeDataTable()
         Dim langPath As String = Request.PhysicalApplicationPath
         Dim xmlFile As String = "Language01.xml"
-        Dim lang As String
         Dim selectCatID As Integer = 208
 
         If Session("LangID") Is Nothing Then
             Session("LangID") = 1
         End If
 
-        lang = "lang" & Session("LangID").ToString
         dtLangData = GetLanguageDataTable(langPath, xmlFile, CStr(selectCatID), 1)
     End Sub
 
